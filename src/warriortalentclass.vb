@@ -373,7 +373,7 @@ Public Class warriortalentclass
             thistalentlist.Add(warriorBl1Tal9Ran1)
         ElseIf this1d = "2" Then
 
-            thistalentlist.Add(warriorBl1Tal9Ran3)
+            thistalentlist.Add(warriorBl1Tal9Ran2)
 
         ElseIf this1d = "3" Then
 
