@@ -221,7 +221,7 @@ Public Class warriortalentclass
         thistalentlist = emptylist
         thistalentlist.Clear()
         ' The empty initial value is overwritten before it is first compared.
-        Dim this1d As String = ""
+        Dim talentchar As String = ""
 
 
         ' Each position in talentstring is a fixed talent slot. Positions 0 to 19 are the 20
@@ -229,7 +229,7 @@ Public Class warriortalentclass
         ' The string needs at least 61 characters, or indexing throws IndexOutOfRangeException
         ' partway through, before any entry reaches talentlist. Characters after position 60 are
         ' ignored. A null talentstring throws NullReferenceException here.
-        this1d = talentstring(0)
+        talentchar = talentstring(0)
 
 
 
@@ -237,14 +237,14 @@ Public Class warriortalentclass
         ' with "1", "2" and "3". Any other character, including "0", a letter or a space, selects
         ' no rank and adds nothing. For example, a code starting "302" adds "84572" for position
         ' 0, nothing for position 1, and "80977" for position 2.
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal1Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal1Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal1Ran3)
 
@@ -252,304 +252,304 @@ Public Class warriortalentclass
 
         ' Position 1 is Bl1 talent 2. Its rank 3 field is empty, so "3" here adds an empty
         ' identifier.
-        this1d = talentstring(1)
+        talentchar = talentstring(1)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal2Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal2Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal2Ran3)
 
         End If
 
 
-        this1d = talentstring(2)
+        talentchar = talentstring(2)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal3Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal3Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal3Ran3)
 
         End If
 
 
-        this1d = talentstring(3)
+        talentchar = talentstring(3)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal4Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal4Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal4Ran3)
 
         End If
 
-        this1d = talentstring(4)
+        talentchar = talentstring(4)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal5Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal5Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal5Ran3)
 
         End If
 
-        this1d = talentstring(5)
+        talentchar = talentstring(5)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal6Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal6Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal6Ran3)
 
         End If
 
 
-        this1d = talentstring(6)
+        talentchar = talentstring(6)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal7Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal7Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal7Ran3)
 
         End If
 
-        this1d = talentstring(7)
+        talentchar = talentstring(7)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal8Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal8Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal8Ran3)
 
         End If
 
         ' Position 8 is Bl1 talent 9. Only rank 1 has an identifier.
-        this1d = talentstring(8)
+        talentchar = talentstring(8)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal9Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal9Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal9Ran3)
 
         End If
 
 
-        this1d = talentstring(9)
+        talentchar = talentstring(9)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal10Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal10Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal10Ran3)
 
         End If
 
 
-        this1d = talentstring(10)
+        talentchar = talentstring(10)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal11Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal11Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal11Ran3)
 
         End If
-        this1d = talentstring(11)
+        talentchar = talentstring(11)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal12Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal12Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal12Ran3)
 
         End If
 
-        this1d = talentstring(12)
+        talentchar = talentstring(12)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal13Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal13Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal13Ran3)
 
         End If
 
-        this1d = talentstring(13)
+        talentchar = talentstring(13)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal14Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal14Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal14Ran3)
 
         End If
 
-        this1d = talentstring(14)
+        talentchar = talentstring(14)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal15Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal15Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal15Ran3)
 
         End If
 
-        this1d = talentstring(15)
+        talentchar = talentstring(15)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal16Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal16Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal16Ran3)
 
         End If
 
 
-        this1d = talentstring(16)
+        talentchar = talentstring(16)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal17Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal17Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal17Ran3)
 
         End If
-        this1d = talentstring(17)
+        talentchar = talentstring(17)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal18Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal18Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal18Ran3)
 
         End If
-        this1d = talentstring(18)
+        talentchar = talentstring(18)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal19Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal19Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal19Ran3)
 
         End If
-        this1d = talentstring(19)
+        talentchar = talentstring(19)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl1Tal20Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl1Tal20Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl1Tal20Ran3)
 
@@ -558,608 +558,608 @@ Public Class warriortalentclass
         ' Tree Bl2 starts here at position 20. Bl2 has 21 talents, one more than the other trees,
         ' so Bl3 starts at position 41, not 40. Inserting or removing a talent in any tree shifts
         ' every later position.
-        this1d = talentstring(20)
+        talentchar = talentstring(20)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal1Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal1Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal1Ran3)
 
         End If
-        this1d = talentstring(21)
+        talentchar = talentstring(21)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal2Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal2Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal2Ran3)
 
         End If
-        this1d = talentstring(22)
+        talentchar = talentstring(22)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal3Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal3Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal3Ran3)
 
         End If
-        this1d = talentstring(23)
+        talentchar = talentstring(23)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal4Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal4Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal4Ran3)
 
         End If
-        this1d = talentstring(24)
+        talentchar = talentstring(24)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal5Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal5Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal5Ran3)
 
         End If
-        this1d = talentstring(25)
+        talentchar = talentstring(25)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal6Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal6Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal6Ran3)
 
         End If
-        this1d = talentstring(26)
+        talentchar = talentstring(26)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal7Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal7Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal7Ran3)
 
         End If
-        this1d = talentstring(27)
+        talentchar = talentstring(27)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal8Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal8Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal8Ran3)
 
         End If
-        this1d = talentstring(28)
+        talentchar = talentstring(28)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal9Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal9Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal9Ran3)
 
         End If
-        this1d = talentstring(29)
+        talentchar = talentstring(29)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal10Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal10Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal10Ran3)
 
         End If
-        this1d = talentstring(30)
+        talentchar = talentstring(30)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal11Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal11Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal11Ran3)
 
         End If
-        this1d = talentstring(31)
+        talentchar = talentstring(31)
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal12Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal12Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal12Ran3)
 
         End If
-        this1d = talentstring(32)
+        talentchar = talentstring(32)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal13Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal13Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal13Ran3)
 
         End If
-        this1d = talentstring(33)
+        talentchar = talentstring(33)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal14Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal14Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal14Ran3)
 
         End If
-        this1d = talentstring(34)
+        talentchar = talentstring(34)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal15Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal15Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal15Ran3)
 
         End If
-        this1d = talentstring(35)
+        talentchar = talentstring(35)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal16Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal16Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal16Ran3)
 
         End If
-        this1d = talentstring(36)
+        talentchar = talentstring(36)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal17Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal17Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal17Ran3)
 
         End If
-        this1d = talentstring(37)
+        talentchar = talentstring(37)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal18Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal18Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal18Ran3)
 
         End If
-        this1d = talentstring(38)
+        talentchar = talentstring(38)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal19Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal19Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal19Ran3)
 
         End If
-        this1d = talentstring(39)
+        talentchar = talentstring(39)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal20Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal20Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal20Ran3)
 
         End If
-        this1d = talentstring(40)
+        talentchar = talentstring(40)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl2Tal21Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl2Tal21Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl2Tal21Ran3)
 
         End If
 
         ' Tree Bl3 starts at position 41 and runs through position 60, the last position read.
-        this1d = talentstring(41)
+        talentchar = talentstring(41)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal1Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal1Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal1Ran3)
 
         End If
-        this1d = talentstring(42)
+        talentchar = talentstring(42)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal2Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal2Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal2Ran3)
 
         End If
-        this1d = talentstring(43)
+        talentchar = talentstring(43)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal3Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal3Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal3Ran3)
 
         End If
-        this1d = talentstring(44)
+        talentchar = talentstring(44)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal4Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal4Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal4Ran3)
 
         End If
-        this1d = talentstring(45)
+        talentchar = talentstring(45)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal5Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal5Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal5Ran3)
 
         End If
-        this1d = talentstring(46)
+        talentchar = talentstring(46)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal6Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal6Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal6Ran3)
 
         End If
-        this1d = talentstring(47)
+        talentchar = talentstring(47)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal7Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal7Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal7Ran3)
 
         End If
-        this1d = talentstring(48)
+        talentchar = talentstring(48)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal8Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal8Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal8Ran3)
 
         End If
-        this1d = talentstring(49)
+        talentchar = talentstring(49)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal9Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal9Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal9Ran3)
 
         End If
-        this1d = talentstring(50)
+        talentchar = talentstring(50)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal10Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal10Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal10Ran3)
 
         End If
-        this1d = talentstring(51)
+        talentchar = talentstring(51)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal11Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal11Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal11Ran3)
 
         End If
-        this1d = talentstring(52)
+        talentchar = talentstring(52)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal12Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal12Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal12Ran3)
 
         End If
-        this1d = talentstring(53)
+        talentchar = talentstring(53)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal13Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal13Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal13Ran3)
 
         End If
-        this1d = talentstring(54)
+        talentchar = talentstring(54)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal14Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal14Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal14Ran3)
 
         End If
-        this1d = talentstring(55)
+        talentchar = talentstring(55)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal15Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal15Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal15Ran3)
 
         End If
-        this1d = talentstring(56)
+        talentchar = talentstring(56)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal16Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal16Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal16Ran3)
 
         End If
-        this1d = talentstring(57)
+        talentchar = talentstring(57)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal17Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal17Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal17Ran3)
 
         End If
-        this1d = talentstring(58)
+        talentchar = talentstring(58)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal18Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal18Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal18Ran3)
 
         End If
-        this1d = talentstring(59)
+        talentchar = talentstring(59)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal19Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal19Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal19Ran3)
 
         End If
         ' Position 60 is the last one read. Anything after it in talentstring has no effect.
-        this1d = talentstring(60)
+        talentchar = talentstring(60)
 
 
-        If this1d = "1" Then
+        If talentchar = "1" Then
 
             thistalentlist.Add(warriorBl3Tal20Ran1)
-        ElseIf this1d = "2" Then
+        ElseIf talentchar = "2" Then
 
             thistalentlist.Add(warriorBl3Tal20Ran2)
 
-        ElseIf this1d = "3" Then
+        ElseIf talentchar = "3" Then
 
             thistalentlist.Add(warriorBl3Tal20Ran3)
 
