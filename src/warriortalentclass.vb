@@ -1168,16 +1168,16 @@ Public Class warriortalentclass
         ' Entries go out in position order: all of Bl1, then Bl2, then Bl3, with talents in
         ' ascending order inside each tree. A talent left at rank zero leaves no gap in the
         ' output.
-        Dim tempstring As String
+        Dim talent As String
         ' Entries are copied out of thistalentlist, so talentlist holds plain strings and is not
         ' affected when the next call clears the shared list.
-        For Each tempstring In thistalentlist
+        For Each talent In thistalentlist
 
             ' Each identifier becomes one tagged entry. With identifier "84572" and spec "x", the
             ' entry is "<spell>84572</spell><spec>x</spec>". spec is inserted exactly as given,
             ' with no escaping of angle brackets. When the chosen rank field is an empty string,
             ' the entry is "<spell></spell><spec>x</spec>".
-            talentlist.Add("<spell>" & tempstring & "</spell><spec>" & spec & "</spec>")
+            talentlist.Add("<spell>" & talent & "</spell><spec>" & spec & "</spec>")
         Next
 
         ' This is the same list the caller passed in. New entries go after whatever it already
